@@ -45,7 +45,7 @@ Module basFileCheckDB
         strUserAppFullPath = ""
         strConection = ""
         intGuideStep = 0
-        strPath = pGetPathAppSetting()
+        strPath = pGetPathSettingApp()
 
         '初期設定（アプリケーション直下にデータベースファイルがある想定）
         conChkADO = New ADODB.Connection

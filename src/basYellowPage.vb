@@ -821,7 +821,7 @@ Module basYellowPage
                     ' names line up. For example, a length of 12 gets 8 spaces, and any name over
                     ' 20 gets none. Each item is 会社名略名, padding, a tab, then 会社名, so the full name
                     ' is the text after the tab.
-                    lngSizeBuf = LenB(strKJCompName)
+                    lngSizeBuf = pLenByte(strKJCompName)
                     If lngSizeBuf > 20 Then
                         strSpaceBuf = ""
                     Else
@@ -1348,7 +1348,7 @@ Module basYellowPage
                             objRange = objSheet.Cells(rowNo, i + 1)
 
                             Select Case i
-                                Case 15
+                                Case 22
                                     If pIn2Number(objRecordSet(i).ToString) = 9 Then
                                         objRange.Value = "×"
                                     Else

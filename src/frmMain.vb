@@ -184,6 +184,7 @@ Public Class frmMain
         objFor.ChkFamilyName.Checked = pinfYp.bolChkFamilyName
         objFor.ChkName.Checked = pinfYp.bolChkName
         objFor.ChkAlwaysConnect.Checked = pinfYp.bolAlwaysConnect
+        objFor.ChkMark.Checked = pinfYp.bolPutMark
         objFor.TxtGreetingComment.Text = pinfYp.strGreetingComment
         objFor.TxtGreetingCommentComp.Text = pinfYp.strGreetingCommentCompany
         ' Pattern 0 selects A and 2 selects C. Any other value selects B.
@@ -840,7 +841,7 @@ Public Class frmMain
     Private Sub AppFirstMoveMDB()
         Dim strBaseFolder As String = pGetAppPath()
         Dim strFromFileFull = pAdd_PathFileNet(strBaseFolder, "braneRix.mdb")
-        Dim strTo As String = pGetPathAppSetting()
+        Dim strTo As String = pGetPathSettingApp()
         Dim bolChk As Boolean = False
         Dim strMsg As String = ""
 

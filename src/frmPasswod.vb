@@ -394,7 +394,7 @@ Public Class frmPasswod
     'ファイルから設定読込
     Private Sub GetSaveFromControlSetting(ByVal bolGet As eGetSave)
 
-        Dim strPathApp As String = pGetPathAppPathSetting()
+        Dim strPathApp As String = pGetPathSettingApp()
         Dim intFile As Integer
         Dim strFileName As String
         Dim strData As String

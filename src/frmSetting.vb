@@ -177,7 +177,7 @@ Public Class frmSetting
     Private Sub TxtPath_DragDrop(sender As Object, e As DragEventArgs) _
         Handles TxtPath.DragDrop
         Dim pAryStr As String()
-        Dim objFileAttr As System.IO.FileAttributes = System.IO.File.GetAttributes("C:\")
+        Dim objFileAttr As System.IO.FileAttributes
         Dim strMsg = "ファイルは追加できません."
         Dim intMatch As Integer = 0
 

@@ -1,0 +1,120 @@
+' Stand-in for ADOX (ADO Extensions for DDL) over the Jet provider: it hands everything on to SQLite
+' through Mono.Data.Sqlite. The "Access database" braneRix.mdb is really a SQLite file.
+Imports System
+Imports System.Collections
+Imports System.Collections.Generic
+Imports Mono.Data.Sqlite
+
+Namespace ADOX
+
+    Public Enum DataTypeEnum
+        adInteger = 3
+        adWChar = 130
+        adVarWChar = 202
+    End Enum
+
+    Public Enum ColumnAttributesEnum
+        adColFixed = 1
+        adColNullable = 2
+    End Enum
+
+    Public Class Catalog
+        ' An ADODB.Connection, opened before it is set here.
+        Public Property ActiveConnection As Object
+
+        Public Sub New()
+        End Sub
+
+        ' Looking up a table that does not exist throws, as in ADOX.
+        Public ReadOnly Property Tables(ByVal name As String) As Table
+            Get
+                Dim conn As SqliteConnection = CType(ActiveConnection, ADODB.Connection).Sqlite
+                Using cmd As SqliteCommand = conn.CreateCommand()
+                    cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' AND name = ? COLLATE NOCASE"
+                    cmd.Parameters.Add(New SqliteParameter With {.Value = name})
+                    Dim found As Object = cmd.ExecuteScalar()
+                    If found Is Nothing Then
+                        Throw New IndexOutOfRangeException("Item cannot be found in the collection corresponding to the requested name or ordinal: " & name)
+                    End If
+                    Dim tbl As New Table
+                    tbl.Name = CStr(found)
+                    tbl.Columns.Sqlite = conn
+                    Return tbl
+                End Using
+            End Get
+        End Property
+    End Class
+
+    Public Class Table
+        Private mColumns As New Columns(Me)
+
+        Public Property Name As String
+
+        Public Sub New()
+        End Sub
+
+        Public ReadOnly Property Columns() As Columns
+            Get
+                Return mColumns
+            End Get
+        End Property
+    End Class
+
+    Public Class Columns
+        Implements IEnumerable
+
+        Private mTable As Table
+        Friend Sqlite As SqliteConnection
+
+        Friend Sub New(ByVal table As Table)
+            mTable = table
+        End Sub
+
+        ' Gives the table's current columns (by name).
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Dim list As New List(Of Column)
+            If Sqlite IsNot Nothing Then
+                Using cmd As SqliteCommand = Sqlite.CreateCommand()
+                    cmd.CommandText = "PRAGMA table_info([" & mTable.Name & "])"
+                    Using reader As SqliteDataReader = cmd.ExecuteReader()
+                        Do While reader.Read()
+                            list.Add(New Column With {.Name = CStr(reader("name"))})
+                        Loop
+                    End Using
+                End Using
+            End If
+            Return list.GetEnumerator()
+        End Function
+
+        ' Adds the column to the table. Its own Type and DefinedSize are used; the type given
+        ' here is only the default. Nullable is SQLite's default.
+        Public Sub Append(ByVal column As Column, ByVal type As DataTypeEnum)
+            If column.Type <> 0 Then type = column.Type
+            Dim sqlType As String
+            If type = DataTypeEnum.adInteger Then
+                sqlType = "INTEGER"
+            Else
+                sqlType = "TEXT(" & column.DefinedSize & ")"
+            End If
+            Using cmd As SqliteCommand = Sqlite.CreateCommand()
+                cmd.CommandText = "ALTER TABLE [" & mTable.Name & "] ADD COLUMN [" & column.Name & "] " & sqlType
+                cmd.ExecuteNonQuery()
+            End Using
+        End Sub
+    End Class
+
+    Public Class Column
+        Public Property Name As String
+        Public Property Type As DataTypeEnum
+        Public Property DefinedSize As Integer
+        Public Property Attributes As ColumnAttributesEnum
+
+        Public Sub New()
+        End Sub
+    End Class
+
+    ' Only declared by the app; never used.
+    Public Class Key
+    End Class
+
+End Namespace
