@@ -29,12 +29,12 @@ Module basComm
 
 #Region "値の変換"
     ''' <summary>
-    ''' Nothing と DBNull は strDefault、bolTrim で前後の空白を除く、bolZenkaku で全角にする
+    ''' 前後の空白を除いた文字列。Nothing と DBNull は strDefault、bolSpaceDelete で途中の空白も除く、bolZenkaku で全角にする
     ''' </summary>
-    Public Function pIn2String(ByVal vIn As Object, ByVal bolTrim As Boolean, ByVal strDefault As String, ByVal bolZenkaku As Boolean) As String
+    Public Function pIn2String(ByVal vIn As Object, ByVal bolSpaceDelete As Boolean, ByVal strDefault As String, ByVal bolZenkaku As Boolean) As String
         If vIn Is Nothing OrElse IsDBNull(vIn) Then Return strDefault
-        pIn2String = CStr(vIn)
-        If bolTrim Then pIn2String = pIn2String.Trim
+        pIn2String = CStr(vIn).Trim
+        If bolSpaceDelete Then pIn2String = pIn2String.Replace(" ", "").Replace("　", "")
         If bolZenkaku Then pIn2String = StrConv(pIn2String, VbStrConv.Wide)
     End Function
 
@@ -136,8 +136,12 @@ Module basComm
         pCreatePath(pGetPath2AppDataRoamingGalratecAppExeRoute)
     End Function
 
+    ''' <summary>
+    ''' デスクトップ 無ければ作成する
+    ''' </summary>
     Public Function pGetPath2DeskTop() As String
-        Return Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+        pGetPath2DeskTop = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+        pCreatePath(pGetPath2DeskTop)
     End Function
 
     Public Function pGetComputerName() As String
