@@ -339,7 +339,7 @@ Module basComm
     ''' <summary>
     ''' strFile (Access mdb) に接続する
     ''' </summary>
-    Public Function pOLEDBConnectDB(ByVal strFile As String, ByRef rConn As OleDb.OleDbConnection, ByVal strUser As String, ByVal strPassword As String, ByVal bolMsg As Boolean, ByVal strOption As String) As eRetCode
+    Public Function pOLEDBConnectDB(ByVal strFile As String, ByRef rConn As OleDb.OleDbConnection, ByVal strUser As String, ByVal strPassword As String, ByVal bolOption As Boolean, ByVal strOption As String) As eRetCode
         pOLEDBDisConnectDB(rConn)
         Try
             rConn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFile & ";")
