@@ -81,7 +81,6 @@ Partial Class frmEdit
         'TxtSei
         '
         Me.TxtSei.Location = New System.Drawing.Point(130, 9)
-        Me.TxtSei.MaxLength = 50
         Me.TxtSei.Name = "TxtSei"
         Me.TxtSei.Size = New System.Drawing.Size(110, 19)
         Me.TxtSei.TabIndex = 0
@@ -89,7 +88,6 @@ Partial Class frmEdit
         'TxtMei
         '
         Me.TxtMei.Location = New System.Drawing.Point(290, 9)
-        Me.TxtMei.MaxLength = 50
         Me.TxtMei.Name = "TxtMei"
         Me.TxtMei.Size = New System.Drawing.Size(110, 19)
         Me.TxtMei.TabIndex = 1
@@ -97,7 +95,6 @@ Partial Class frmEdit
         'TxtKanaSei
         '
         Me.TxtKanaSei.Location = New System.Drawing.Point(130, 33)
-        Me.TxtKanaSei.MaxLength = 50
         Me.TxtKanaSei.Name = "TxtKanaSei"
         Me.TxtKanaSei.Size = New System.Drawing.Size(270, 19)
         Me.TxtKanaSei.TabIndex = 2
@@ -105,7 +102,6 @@ Partial Class frmEdit
         'TxtCompName
         '
         Me.TxtCompName.Location = New System.Drawing.Point(130, 57)
-        Me.TxtCompName.MaxLength = 100
         Me.TxtCompName.Name = "TxtCompName"
         Me.TxtCompName.Size = New System.Drawing.Size(270, 19)
         Me.TxtCompName.TabIndex = 3
@@ -113,7 +109,6 @@ Partial Class frmEdit
         'TxtCompNameRyaku
         '
         Me.TxtCompNameRyaku.Location = New System.Drawing.Point(130, 81)
-        Me.TxtCompNameRyaku.MaxLength = 50
         Me.TxtCompNameRyaku.Name = "TxtCompNameRyaku"
         Me.TxtCompNameRyaku.Size = New System.Drawing.Size(270, 19)
         Me.TxtCompNameRyaku.TabIndex = 4
@@ -121,7 +116,6 @@ Partial Class frmEdit
         'TxtKanaCompName
         '
         Me.TxtKanaCompName.Location = New System.Drawing.Point(130, 105)
-        Me.TxtKanaCompName.MaxLength = 100
         Me.TxtKanaCompName.Name = "TxtKanaCompName"
         Me.TxtKanaCompName.Size = New System.Drawing.Size(270, 19)
         Me.TxtKanaCompName.TabIndex = 5
@@ -129,7 +123,6 @@ Partial Class frmEdit
         'TxtSection1
         '
         Me.TxtSection1.Location = New System.Drawing.Point(130, 129)
-        Me.TxtSection1.MaxLength = 100
         Me.TxtSection1.Name = "TxtSection1"
         Me.TxtSection1.Size = New System.Drawing.Size(270, 19)
         Me.TxtSection1.TabIndex = 6
@@ -137,7 +130,6 @@ Partial Class frmEdit
         'TxtSection2
         '
         Me.TxtSection2.Location = New System.Drawing.Point(130, 153)
-        Me.TxtSection2.MaxLength = 100
         Me.TxtSection2.Name = "TxtSection2"
         Me.TxtSection2.Size = New System.Drawing.Size(270, 19)
         Me.TxtSection2.TabIndex = 7
@@ -145,7 +137,6 @@ Partial Class frmEdit
         'TxtPost
         '
         Me.TxtPost.Location = New System.Drawing.Point(130, 177)
-        Me.TxtPost.MaxLength = 50
         Me.TxtPost.Name = "TxtPost"
         Me.TxtPost.Size = New System.Drawing.Size(270, 19)
         Me.TxtPost.TabIndex = 8
@@ -153,7 +144,6 @@ Partial Class frmEdit
         'TxtTel
         '
         Me.TxtTel.Location = New System.Drawing.Point(130, 201)
-        Me.TxtTel.MaxLength = 20
         Me.TxtTel.Name = "TxtTel"
         Me.TxtTel.Size = New System.Drawing.Size(270, 19)
         Me.TxtTel.TabIndex = 9
@@ -161,7 +151,6 @@ Partial Class frmEdit
         'TxtMobileTel
         '
         Me.TxtMobileTel.Location = New System.Drawing.Point(130, 225)
-        Me.TxtMobileTel.MaxLength = 20
         Me.TxtMobileTel.Name = "TxtMobileTel"
         Me.TxtMobileTel.Size = New System.Drawing.Size(270, 19)
         Me.TxtMobileTel.TabIndex = 10
@@ -169,7 +158,6 @@ Partial Class frmEdit
         'TxtFax
         '
         Me.TxtFax.Location = New System.Drawing.Point(130, 249)
-        Me.TxtFax.MaxLength = 20
         Me.TxtFax.Name = "TxtFax"
         Me.TxtFax.Size = New System.Drawing.Size(270, 19)
         Me.TxtFax.TabIndex = 11
@@ -177,7 +165,6 @@ Partial Class frmEdit
         'TxtMailPC
         '
         Me.TxtMailPC.Location = New System.Drawing.Point(130, 273)
-        Me.TxtMailPC.MaxLength = 100
         Me.TxtMailPC.Name = "TxtMailPC"
         Me.TxtMailPC.Size = New System.Drawing.Size(270, 19)
         Me.TxtMailPC.TabIndex = 12
@@ -185,7 +172,6 @@ Partial Class frmEdit
         'TxtMailMobile
         '
         Me.TxtMailMobile.Location = New System.Drawing.Point(130, 297)
-        Me.TxtMailMobile.MaxLength = 100
         Me.TxtMailMobile.Name = "TxtMailMobile"
         Me.TxtMailMobile.Size = New System.Drawing.Size(270, 19)
         Me.TxtMailMobile.TabIndex = 13
@@ -193,7 +179,6 @@ Partial Class frmEdit
         'TxtCompURL
         '
         Me.TxtCompURL.Location = New System.Drawing.Point(130, 321)
-        Me.TxtCompURL.MaxLength = 250
         Me.TxtCompURL.Name = "TxtCompURL"
         Me.TxtCompURL.Size = New System.Drawing.Size(270, 19)
         Me.TxtCompURL.TabIndex = 14
@@ -201,7 +186,6 @@ Partial Class frmEdit
         'TxtZipCode
         '
         Me.TxtZipCode.Location = New System.Drawing.Point(130, 345)
-        Me.TxtZipCode.MaxLength = 10
         Me.TxtZipCode.Name = "TxtZipCode"
         Me.TxtZipCode.Size = New System.Drawing.Size(100, 19)
         Me.TxtZipCode.TabIndex = 15
@@ -209,7 +193,6 @@ Partial Class frmEdit
         'TxtAddress1
         '
         Me.TxtAddress1.Location = New System.Drawing.Point(130, 369)
-        Me.TxtAddress1.MaxLength = 100
         Me.TxtAddress1.Name = "TxtAddress1"
         Me.TxtAddress1.Size = New System.Drawing.Size(270, 19)
         Me.TxtAddress1.TabIndex = 16
@@ -217,7 +200,6 @@ Partial Class frmEdit
         'TxtAddress2
         '
         Me.TxtAddress2.Location = New System.Drawing.Point(130, 393)
-        Me.TxtAddress2.MaxLength = 100
         Me.TxtAddress2.Name = "TxtAddress2"
         Me.TxtAddress2.Size = New System.Drawing.Size(270, 19)
         Me.TxtAddress2.TabIndex = 17
@@ -225,7 +207,6 @@ Partial Class frmEdit
         'TxtBuilding
         '
         Me.TxtBuilding.Location = New System.Drawing.Point(130, 417)
-        Me.TxtBuilding.MaxLength = 100
         Me.TxtBuilding.Name = "TxtBuilding"
         Me.TxtBuilding.Size = New System.Drawing.Size(270, 19)
         Me.TxtBuilding.TabIndex = 18
@@ -233,7 +214,6 @@ Partial Class frmEdit
         'TxtCompMailAddr
         '
         Me.TxtCompMailAddr.Location = New System.Drawing.Point(415, 252)
-        Me.TxtCompMailAddr.MaxLength = 200
         Me.TxtCompMailAddr.Name = "TxtCompMailAddr"
         Me.TxtCompMailAddr.Size = New System.Drawing.Size(220, 19)
         Me.TxtCompMailAddr.TabIndex = 19
@@ -243,7 +223,6 @@ Partial Class frmEdit
         Me.CmbGroupA.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
         Me.CmbGroupA.FormattingEnabled = True
         Me.CmbGroupA.Location = New System.Drawing.Point(490, 283)
-        Me.CmbGroupA.MaxLength = 50
         Me.CmbGroupA.Name = "CmbGroupA"
         Me.CmbGroupA.Size = New System.Drawing.Size(145, 20)
         Me.CmbGroupA.TabIndex = 20
@@ -253,7 +232,6 @@ Partial Class frmEdit
         Me.CmbGroupB.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
         Me.CmbGroupB.FormattingEnabled = True
         Me.CmbGroupB.Location = New System.Drawing.Point(490, 307)
-        Me.CmbGroupB.MaxLength = 50
         Me.CmbGroupB.Name = "CmbGroupB"
         Me.CmbGroupB.Size = New System.Drawing.Size(145, 20)
         Me.CmbGroupB.TabIndex = 21
@@ -263,7 +241,6 @@ Partial Class frmEdit
         Me.CmbGroupC.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
         Me.CmbGroupC.FormattingEnabled = True
         Me.CmbGroupC.Location = New System.Drawing.Point(490, 331)
-        Me.CmbGroupC.MaxLength = 50
         Me.CmbGroupC.Name = "CmbGroupC"
         Me.CmbGroupC.Size = New System.Drawing.Size(145, 20)
         Me.CmbGroupC.TabIndex = 22

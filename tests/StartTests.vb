@@ -72,7 +72,10 @@ Public Class StartTests
         Dim f = StartMain()
         f.CmdLow.PerformClick()
         Assert.That(f.Visible, [Is].True)
-        f.Location = New Point(40, 50)
+        f.Location = New Point(30, 30)
+        Raise(f.picAldafen, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Raise(f.picAldafen, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 15, 25, 0))
+        Assert.That(f.Location, [Is].EqualTo(New Point(40, 50)))
         f.CmbGroup.Text = "取引先"
 
         AnswerMessage(DialogResult.No)

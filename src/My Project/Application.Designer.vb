@@ -6,7 +6,7 @@ Namespace My
     Partial Friend Class MyApplication
         Public Sub New()
             MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
-            Me.IsSingleInstance = False
+            Me.IsSingleInstance = True
             Me.EnableVisualStyles = True
             Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
         End Sub
