@@ -227,7 +227,7 @@ Module basComm
         If bolClear Then objList.Items.Clear()
         objList.Items.Add(strItem)
         If bolSelect Then objList.SelectedIndex = objList.Items.Count - 1
-        If bolRedraw Then objList.Refresh()
+        If bolRedraw Then pControlRedrawOn(objList)
         If bolFocus Then objList.Focus()
     End Sub
 

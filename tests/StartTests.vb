@@ -46,6 +46,15 @@ Public Class StartTests
         Assert.That(Messages, [Is].EqualTo({"アドレスブックを終了します."}))
     End Sub
 
+    <Test> Public Sub J1_SettingsNamingAFolderWithoutDatabaseShowNoDataRow()
+        File.WriteAllText(IniFile, "DataBasePath:" & Path.Combine(AppDir, "nowhere"))
+        Dim f As New frmMain
+        f.Show()
+        Pump(Function() f.CmdAdd.Enabled AndAlso f.lstName.Items.Count > 0)
+        Assert.That(Messages, [Is].EqualTo({"指定のファイルが存在していません." & vbCrLf & "管理者に連絡してください."}))
+        Assert.That(f.lstName.Items.Cast(Of String), [Is].EqualTo({"データファイルが存在しません."}))
+    End Sub
+
     <Test> Public Sub J13_StartWithTheOsSetsAndRemovesTheRunValue()
         UseDatabase()
         Dim f = StartMain()
