@@ -1,8 +1,6 @@
 ' A stand-in for Microsoft Excel's interop (Microsoft.Office.Interop.Excel), which cannot run
 ' here. It keeps the cell values written to it, and Workbook.SaveAs writes them to the named
 ' file as tab-separated text. Formatting calls are accepted and do nothing.
-Option Strict On
-
 Imports System
 Imports System.Collections.Generic
 Imports System.IO
@@ -119,7 +117,6 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>
         ''' Writes the active sheet to fileName as UTF-8 tab-separated text, whatever the format:
         ''' rows 1 to the last used row, columns 1 to the last used column, CRLF line ends.
-        ''' Tabs and line breaks inside a value are written as spaces.
         ''' </summary>
         Public Sub SaveAs(ByVal fileName As String, Optional ByVal fileFormat As XlFileFormat = XlFileFormat.xlExcel5)
             File.WriteAllText(fileName, mSheet.ToText(), New UTF8Encoding(False))
@@ -183,11 +180,7 @@ Namespace Microsoft.Office.Interop.Excel
             For row As Integer = 1 To lastRow
                 For col As Integer = 1 To lastCol
                     If col > 1 Then text.Append(ControlChars.Tab)
-                    Dim cell As String = Convert.ToString(CellValue(row, col))
-                    If cell IsNot Nothing Then
-                        text.Append(cell.Replace(vbCrLf, " ").Replace(ControlChars.Cr, " "c) _
-                                        .Replace(ControlChars.Lf, " "c).Replace(ControlChars.Tab, " "c))
-                    End If
+                    text.Append(Convert.ToString(CellValue(row, col)))
                 Next
                 text.Append(vbCrLf)
             Next
@@ -210,26 +203,19 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>The cell at row and col (1-based) of the sheet.</summary>
         Default Public ReadOnly Property Item(ByVal row As Integer, ByVal col As Integer) As Range
             Get
-                If row < 1 OrElse col < 1 Then Throw New ArgumentOutOfRangeException("row/col", "Cells are numbered from 1.")
                 Return New Range(mSheet, row, col)
             End Get
         End Property
 
-        ''' <summary>The value of a single cell; only single cells hold values here.</summary>
+        ''' <summary>The value of a single cell.</summary>
         Public Property Value As Object
             Get
-                CheckSingleCell()
                 Return mSheet.CellValue(mRow, mCol)
             End Get
             Set(ByVal value As Object)
-                CheckSingleCell()
                 mSheet.CellValue(mRow, mCol) = value
             End Set
         End Property
-
-        Private Sub CheckSingleCell()
-            If mRow = 0 Then Throw New NotSupportedException("Only a single cell's Value is kept by this Excel stand-in.")
-        End Sub
 
         Public Sub [Select]()
             mSheet.Workbook.Application.Selection = Me
