@@ -78,6 +78,7 @@ Module basFileCheckDB
                 If pRetVal = eRetCode.failed Then
                     strMsg = "指定のファイルが存在していません."
                     strMsg = strMsg & vbCrLf & "管理者に連絡してください."
+                    MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else
                     bolBackFileMoveFlg = True
                 End If
@@ -117,6 +118,7 @@ Module basFileCheckDB
             ' The catalog reference is dropped before the connection it uses is closed.
             conChkADOX = Nothing
             conChkADO.Close()
+            pChkTableField = eRetCode.ok
         Catch ex As Exception
             strMsg = "pChkTableField.でエラーがありました."
             strMsg = strMsg & vbCrLf & " " & ex.Message
@@ -178,6 +180,7 @@ Module basFileCheckDB
             'すでに、テーブルが存在している場合
 
             '片付けて、正常終了
+            AddTableToM_PASSWORD = eRetCode.ok
             Exit Function
         End If
 
@@ -207,8 +210,12 @@ Module basFileCheckDB
             strSQL = strSQL & ")"
 
             objDBADO.Execute(strSQL)
+            ' The catalog read its table list before the CREATE, so it is refreshed for the
+            ' column check of M_PASSWORD that follows.
+            objCat.Tables.Refresh()
 
             bolReturn = True
+            AddTableToM_PASSWORD = eRetCode.ok
         Catch ex As Exception
             strErrMsg = "AddTableToM_PASSWORD.でエラーがありました."
             strErrMsg = strErrMsg & vbCrLf & " " & ex.Message
@@ -304,6 +311,7 @@ Module basFileCheckDB
                     End If
                 Next ii
             End If
+            AppendField = eRetCode.ok
         Catch ex As Exception
             strMsg = "エラーがありました." & ex.Message
             MsgBox(strMsg)
@@ -385,6 +393,7 @@ Module basFileCheckDB
                     End If
                 Next ii
             End If
+            AppendField2M_USER = eRetCode.ok
         Catch ex As Exception
             strMsg = "エラーがありました." & ex.Message
             MsgBox(strMsg)
@@ -488,6 +497,7 @@ Module basFileCheckDB
                     End If
                 Next ii
             End If
+            AppendField2M_COMPANY = eRetCode.ok
         Catch ex As Exception
             strMsg = "エラーがありました." & ex.Message
             MsgBox(strMsg)
@@ -598,6 +608,7 @@ Module basFileCheckDB
                     End If
                 Next ii
             End If
+            AppendField2M_PASSWORD = eRetCode.ok
         Catch ex As Exception
             strMsg = "エラーがありました." & ex.Message
             MsgBox(strMsg)

@@ -139,7 +139,7 @@ Module basYellowPage
                         End If
                     Loop Until strIn Is Nothing
 
-                    If X = 2 Then pGetSaveAddressBookSetting = eRetCode.ok
+                    pGetSaveAddressBookSetting = eRetCode.ok
                 Catch ex As Exception
 
                 Finally
@@ -379,18 +379,18 @@ Module basYellowPage
 
         Try
             objCom.Connection = pMDBConn
-            ' UNION ALL keeps a name that appears in more than one of グループA, グループB and グループC once
-            ' for each column. Group By only removes duplicates within one column.
+            ' UNION keeps a name that appears in more than one of グループA, グループB and グループC once,
+            ' so each name is inserted or counted in intUseCount only once.
             strSQL = " SELECT m.[グループA] as 名称"
             strSQL = strSQL & " From M_USER As m "
             strSQL = strSQL & " Where m.[グループA] is not null"
             strSQL = strSQL & " Group By m.[グループA]"
-            strSQL = strSQL & " union all "
+            strSQL = strSQL & " union "
             strSQL = strSQL & " SELECT m.[グループB] as 名称"
             strSQL = strSQL & " From M_USER As m "
             strSQL = strSQL & " Where m.[グループB] is not null"
             strSQL = strSQL & " Group By m.[グループB]"
-            strSQL = strSQL & " union all "
+            strSQL = strSQL & " union "
             strSQL = strSQL & " SELECT m.[グループC] as 名称"
             strSQL = strSQL & " From M_USER As m "
             strSQL = strSQL & " Where m.[グループC] is not null"
@@ -1267,7 +1267,11 @@ Module basYellowPage
         If pbolOLEDBConnect = False Then
             System.Windows.Forms.Application.DoEvents()
             pRetVal = pOLEDBConnectDB(pinfYp.strFileDbFull, pMDBConn, "", "", False, "")
-            If pRetVal = eRetCode.failed Then Return eRetCode.failed
+            If pRetVal = eRetCode.failed Then
+                objExcel.Quit()
+                Call ReleaseComObject(objExcel)
+                Return eRetCode.failed
+            End If
         End If
 
         objExcel.Visible = False
@@ -1277,6 +1281,8 @@ Module basYellowPage
         ' An existing Memberlist.xls on the desktop is deleted first. If that fails, nothing is
         ' exported.
         If pFileDelete(strFileName, "") = eRetCode.failed Then
+            objExcel.Quit()
+            Call ReleaseComObject(objExcel)
             Return eRetCode.failed
         End If
 
@@ -1309,6 +1315,8 @@ Module basYellowPage
             ' released, and the result stays failed.
             If objRecordSet.HasRows = False Then
                 '無
+                objRecordSet.Close()
+                If pinfYp.bolAlwaysConnect = False Then Call pOLEDBDisConnectDB(pMDBConn)
                 Exit Function
             Else
                 objExcel.Visible = False

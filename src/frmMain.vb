@@ -565,7 +565,8 @@ Public Class frmMain
         If e.Index = -1 Then Exit Sub
 
         Try
-            Dim foreBrush As Brush = New SolidBrush(lstName.ForeColor)
+            Dim objBrush As New SolidBrush(lstName.ForeColor)
+            Dim foreBrush As Brush = objBrush
             Dim strTmp As String = lstName.Items(e.Index)
             e.DrawBackground()
             ' Unselected rows that contain the in-house marker are drawn in blue on light blue.
@@ -582,6 +583,7 @@ Public Class frmMain
                     New RectangleF(e.Bounds.X, e.Bounds.Y, _
                     e.Bounds.Width, e.Bounds.Height))
             e.DrawFocusRectangle()
+            objBrush.Dispose()
         Catch ex As Exception
 
         End Try
@@ -967,6 +969,7 @@ Public Class frmMain
             pRetVal = pOLEDBConnectDB(pinfYp.strFileDbFull, pMDBConn, "", "", False, "")
             If pRetVal = eRetCode.failed Then
                 pAddListBoxItem(mMSG_NODATA_FILE, lstName, True, False, True, False, False, False, True)
+                txtTelNo.Text = ""
                 Return eRetCode.failed
             End If
             txtTelNo.Text = ""
@@ -1102,6 +1105,8 @@ Public Class frmMain
                         strName = pIn2String(objDr.Item("氏").ToString, False, "", False) & " " & pIn2String(objDr.Item("名").ToString, False, "", False)
                         If strCompName <> "" Then
                             strInfoName = strCompName
+                        Else
+                            strInfoName = ""
                         End If
                     Else
                         If strCompName <> "" Then
@@ -1156,6 +1161,7 @@ Public Class frmMain
             strMsg = strMsg & vbCrLf & "のエラーがありまたし."
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If objDr IsNot Nothing Then objDr.Close()
             objDr = Nothing
 
         End Try

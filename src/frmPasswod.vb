@@ -120,6 +120,8 @@ Public Class frmPasswod
         basCommForm.pShowMessageLabel(Me, lblMessage, False, "読込中です...", 3)
         'フォーム内をクリア
         Call ClearText()
+        '新規モードに戻す
+        chkNew.Checked = True
         'データベース読込
         pRetVal = MDBGetM_PASSWORD()
         'メッセージを消す
@@ -337,7 +339,7 @@ Public Class frmPasswod
                 txtPassword.Focus()
             ElseIf txtURL.Text.Trim.IndexOf("'") > -1 Then
                 strErrMsg = "URLに、'(シングルコーテーション)が含まれています."
-                txtKeyName.Focus()
+                txtURL.Focus()
             ElseIf txtUserName.Text.Trim.IndexOf("'") > -1 Then
                 strErrMsg = "ユーザー名に、'(シングルコーテーション)が含まれています."
                 txtUserName.Focus()
@@ -370,6 +372,7 @@ Public Class frmPasswod
         txtURL.Text = ""
         txtUserName.Text = ""
         txtPassword.Text = ""
+        txtRemarks.Text = ""
         txtPassword.PasswordChar = "*"c
         chkMonthAdd.Checked = False
         chkMonthPrev.Checked = False

@@ -25,24 +25,53 @@ Namespace ADOX
         Public Sub New()
         End Sub
 
-        ' Looking up a table that does not exist throws, as in ADOX.
-        Public ReadOnly Property Tables(ByVal name As String) As Table
+        Private mTables As Tables
+
+        ' The table list is read on first use and kept until Tables.Refresh, as in ADOX.
+        Public ReadOnly Property Tables() As Tables
             Get
-                Dim conn As SqliteConnection = CType(ActiveConnection, ADODB.Connection).Sqlite
-                Using cmd As SqliteCommand = conn.CreateCommand()
-                    cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' AND name = ? COLLATE NOCASE"
-                    cmd.Parameters.Add(New SqliteParameter With {.Value = name})
-                    Dim found As Object = cmd.ExecuteScalar()
-                    If found Is Nothing Then
-                        Throw New IndexOutOfRangeException("Item cannot be found in the collection corresponding to the requested name or ordinal: " & name)
-                    End If
-                    Dim tbl As New Table
-                    tbl.Name = CStr(found)
-                    tbl.Columns.Sqlite = conn
-                    Return tbl
-                End Using
+                If mTables Is Nothing Then
+                    mTables = New Tables(CType(ActiveConnection, ADODB.Connection).Sqlite)
+                    mTables.Refresh()
+                End If
+                Return mTables
             End Get
         End Property
+    End Class
+
+    Public Class Tables
+        Private ReadOnly mSqlite As SqliteConnection
+        Private ReadOnly mNames As New List(Of String)
+
+        Friend Sub New(ByVal conn As SqliteConnection)
+            mSqlite = conn
+        End Sub
+
+        ' Looking up a table that is not in the list throws, as in ADOX.
+        Default Public ReadOnly Property Item(ByVal name As String) As Table
+            Get
+                Dim found As String = mNames.Find(Function(n) String.Equals(n, name, StringComparison.OrdinalIgnoreCase))
+                If found Is Nothing Then
+                    Throw New IndexOutOfRangeException("Item cannot be found in the collection corresponding to the requested name or ordinal: " & name)
+                End If
+                Dim tbl As New Table
+                tbl.Name = found
+                tbl.Columns.Sqlite = mSqlite
+                Return tbl
+            End Get
+        End Property
+
+        Public Sub Refresh()
+            mNames.Clear()
+            Using cmd As SqliteCommand = mSqlite.CreateCommand()
+                cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table'"
+                Using reader As SqliteDataReader = cmd.ExecuteReader()
+                    Do While reader.Read()
+                        mNames.Add(CStr(reader("name")))
+                    Loop
+                End Using
+            End Using
+        End Sub
     End Class
 
     Public Class Table

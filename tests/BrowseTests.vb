@@ -38,6 +38,16 @@ Public Class BrowseTests
         Assert.That(Surnames(f), [Is].EqualTo({"*鈴木"}))
     End Sub
 
+    <Test> Public Sub J2_PersonalRowWithoutCompanyShowsNoCompanyOfTheRowBefore()
+        UseDatabase()
+        AddUser("佐藤", "さとう", "アルファ商事", "あるふぁ")
+        AddUser("清水", "しみず", "", "")
+        Dim f = StartMain()
+        f.CmbGroup.Text = "個人順"
+        Assert.That(Surnames(f), [Is].EqualTo({"佐藤", "清水"}))
+        Assert.That(f.lstName.Items(1).ToString, Does.Not.Contain("アルファ商事"))
+    End Sub
+
     <Test> Public Sub J2_InHouseRowIsDrawnBlueOnLightBlue()
         Dim f = StartWithContacts()
         Dim row = Array.IndexOf(Surnames(f), "田中")

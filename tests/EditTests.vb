@@ -56,8 +56,9 @@ Public Class EditTests
     <Test> Public Sub J10_EditedContactIsSavedHiddenAndInHouse()
         UseDatabase()
         AddUser("佐藤", "さとう", "アルファ商事", "あるふぁ", group:="取引先")
-        AddUser("山田", "やまだ", "ベータ", "べーた")
-        Sql("Insert Into M_GROUP (グループ名) Values ('取引先')")
+        AddUser("山田", "やまだ", "ベータ", "べーた", group:="協力会社")
+        Sql("Update M_USER Set グループB = '協力会社' Where 氏 = '佐藤'")
+        Sql("Insert Into M_GROUP (グループ名) Values ('取引先'), ('協力会社')")
         Dim f = StartMain()
         Dim loaded As String = Nothing
         OnDialog(Sub(d)
@@ -73,7 +74,7 @@ Public Class EditTests
 
         Assert.That(loaded, [Is].EqualTo("佐藤/さとう/アルファ商事/取引先"))
         Assert.That(Surnames(f), [Is].EqualTo({"山田"}))
-        Assert.That(Column("Select count(*) From M_GROUP"), [Is].EqualTo({"0"}))
+        Assert.That(Column("Select グループ名 From M_GROUP"), [Is].EqualTo({"協力会社"}))
         f.CmbGroup.Text = "全て"
         Assert.That(Surnames(f), [Is].EqualTo({"*佐藤", "山田"}))
         f.CmbGroup.Text = "非表示"

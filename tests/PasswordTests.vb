@@ -31,6 +31,9 @@ Public Class PasswordTests
         Fill(p, "銀行", "https://bank.example", "user1", "newpass")
         Assert.That(p.lstPass.Items.Count, [Is].EqualTo(1))
         Assert.That(Column("Select PASS_WORD From M_PASSWORD"), [Is].EqualTo({"bmV3cGFzcw=="}))
+
+        Fill(p, "メール", "mail.example", "user2", "pw2")
+        Assert.That(p.lstPass.Items.Count, [Is].EqualTo(2))
         Assert.That(Messages, [Is].Empty)
     End Sub
 

@@ -41,6 +41,7 @@ Public Class SettingTests
             "bolChkFamilyName:True", "bolChkName:True", "bolConnect:False", "LayOutPattern:0", "GreetingComment:拝啓",
             "GreetingComment_COMPANY:お疲れさまです。", "bolMark:True"}))
         Assert.That(Surnames(f), [Is].EqualTo({"佐藤"}))
+        Assert.That(pGetSaveAddressBookSetting(eGetSave.eGet, New pinfYpForm), [Is].EqualTo(eRetCode.ok))
 
         Dim shown As String = Nothing
         OnDialog(Sub(d)

@@ -43,6 +43,7 @@ Public Class StartTests
         CloseMain(f)
         StartMain()
         Assert.That(String.Join(vbLf, Column("Select sql From sqlite_master Order By name")), [Is].EqualTo(schema))
+        Assert.That(pChkTableField(), [Is].EqualTo(eRetCode.ok))
         Assert.That(Messages, [Is].EqualTo({"アドレスブックを終了します."}))
     End Sub
 
