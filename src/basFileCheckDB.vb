@@ -53,8 +53,8 @@ Module basFileCheckDB
         conTable = New ADOX.Table
         'バージョンアップの際
         strPathApp = pGetAppPath()
-        strAppFullPath = pAdd_PathFileNet(strPathApp, "braneRix.mdb")
-        strDBFileName_IN_APP = "braneRix.mdb"  'Appフォルダ直下に置いてあるmdbファイル名
+        strAppFullPath = pAdd_PathFileNet(strPathApp, pFILE_MDB)
+        strDBFileName_IN_APP = pFILE_MDB  'Appフォルダ直下に置いてあるmdbファイル名
 
         '定数のユーザーアプリデータファイルフルパスファイル生成
         strUserAppFullPath = pAdd_PathFileNet(strPath, strDBFileName_IN_APP)

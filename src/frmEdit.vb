@@ -315,7 +315,7 @@ Public Class frmEdit
         Dim strSQL As String = ""
         Dim objCom As New OleDb.OleDbCommand
         Dim strMsg As String = ""
-        Dim strNow As String = Now.ToString("yyyy/MM/dd HH:mm:ss")
+        Dim strNow As String = Now.ToString(pFORMAT_DATE_YMDTIME)
         Dim strCol() As String
         Dim objVal() As Object
         Dim i As Integer = 0

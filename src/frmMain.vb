@@ -16,7 +16,7 @@ Public Class frmMain
     Private mListRowTabCount As Integer = 5
 
     Private Const mHEIGHT_MIN As Integer = 180
-    Private Const mHEIGHT_MAX As Integer = 180 + 37
+    Private Const mHEIGHT_MAX As Integer = mHEIGHT_MIN + 37
     Private Const mMSG_SETSTARTUP As String = "SetStartUp"
     Private Const mMSG_UNSTARTUP As String = "UnStartUp"
     Private Const mMOJI_その他 As String = "他"
@@ -842,12 +842,12 @@ Public Class frmMain
 
     Private Sub AppFirstMoveMDB()
         Dim strBaseFolder As String = pGetAppPath()
-        Dim strFromFileFull = pAdd_PathFileNet(strBaseFolder, "braneRix.mdb")
+        Dim strFromFileFull = pAdd_PathFileNet(strBaseFolder, pFILE_MDB)
         Dim strTo As String = pGetPathSettingApp()
         Dim bolChk As Boolean = False
         Dim strMsg As String = ""
 
-        Dim strTo_FileFull = pAdd_PathFileNet(strTo, "braneRix.mdb")
+        Dim strTo_FileFull = pAdd_PathFileNet(strTo, pFILE_MDB)
         pRetVal = pChk_File(strTo_FileFull)
         ' The file is moved only when the target is missing and the source exists. An existing
         ' copy in the settings folder is never overwritten.
@@ -1020,13 +1020,13 @@ Public Class frmMain
         If strParam = "" Then
         Else
             ' The "other" entry builds one "<> ?" condition for every LstKana item except itself,
-            ' including the blank first item. This literal must stay equal to mMOJI_その他.
-            If strParam = "他" Then
+            ' including the blank first item.
+            If strParam = mMOJI_その他 Then
                 bolWhere = True
                 iMax = LstKana.Items.Count - 1
                 For i = 0 To iMax
                     strGroup = LstKana.Items(i).ToString
-                    If strGroup = "他" Then
+                    If strGroup = mMOJI_その他 Then
                         Continue For
                     End If
                     intCnt = intCnt + 1

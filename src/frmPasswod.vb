@@ -626,8 +626,8 @@ Public Class frmPasswod
                 strSQL = strSQL & " ,?"
                 strSQL = strSQL & " , " & lngMonthAddFlg.ToString
                 strSQL = strSQL & " , 0"
-                strSQL = strSQL & " ,'" & datNow.ToString("yyyy/MM/dd HH:mm:ss") & "'"
-                strSQL = strSQL & " ,'" & datNow.ToString("yyyy/MM/dd HH:mm:ss") & "'"
+                strSQL = strSQL & " ,'" & datNow.ToString(pFORMAT_DATE_YMDTIME) & "'"
+                strSQL = strSQL & " ,'" & datNow.ToString(pFORMAT_DATE_YMDTIME) & "'"
                 strSQL = strSQL & " ,'" & strPCName & "'"
                 strSQL = strSQL & " ,'" & strPCName & "'"
                 strSQL = strSQL & " ,?"
@@ -641,7 +641,7 @@ Public Class frmPasswod
                 strSQL = strSQL & ",PASS_WORD     = ? "
                 strSQL = strSQL & ",MONTH_ADD_FLG =  " & lngMonthAddFlg.ToString
                 strSQL = strSQL & ",REMARKS       = ? "
-                strSQL = strSQL & ",更新日   = '" & datNow.ToString("yyyy/MM/dd HH:mm:ss") & "' "
+                strSQL = strSQL & ",更新日   = '" & datNow.ToString(pFORMAT_DATE_YMDTIME) & "' "
                 strSQL = strSQL & ",更新端末 = '" & strPCName & "' "
 
                 strSQL = strSQL & " WHERE KEYNO = " & lngKeyNo.ToString

@@ -53,7 +53,7 @@ Public Class frmSetting
 
 
         ' ファイルの存在チェック
-        strFile = pAdd_PathFile(strFolder, "braneRix.mdb")
+        strFile = pAdd_PathFile(strFolder, pFILE_MDB)
         pRetVal = pChk_File(strFile)
 
         ' On a missing database file, TxtPath keeps its previous folder.
@@ -73,7 +73,7 @@ Public Class frmSetting
         Dim strMsg As String = ""
         Dim strFileNet As String = ""
 
-        strFileNet = pAdd_PathFileNet(pIn2String(TxtPath.Text, False, "", False), "braneRix.mdb")
+        strFileNet = pAdd_PathFileNet(pIn2String(TxtPath.Text, False, "", False), pFILE_MDB)
 
         ' An empty folder is rejected before the file check, so nothing is saved without a path.
         If pIn2String(TxtPath.Text, False, "", False) = "" Then
@@ -124,7 +124,7 @@ Public Class frmSetting
         pinfYp.strGreetingCommentCompany = pIn2String(TxtGreetingCommentComp.Text, False, "", False)
         ' Overwrites the path set above with the trimmed text, and this value is the one saved.
         pinfYp.strPathDb = TxtPath.Text.Trim
-        pinfYp.strFileDbFull = pAdd_PathFileNet(TxtPath.Text.Trim, "braneRix.mdb")
+        pinfYp.strFileDbFull = pAdd_PathFileNet(TxtPath.Text.Trim, pFILE_MDB)
 
         ' If saving fails, the dialog stays open and pbolGetSetting stays False.
         pRetVal = pGetSaveAddressBookSetting(eGetSave.eSave, pinfYp)
@@ -149,7 +149,7 @@ Public Class frmSetting
         Dim strS As String
         Dim pProcess As System.Diagnostics.Process
 
-        strFileDb = "braneRix.mdb"
+        strFileDb = pFILE_MDB
         strS = pIn2String(Me.TxtPath.Text, False, "", False)
         strFileDb = pAdd_PathFile(strS, strFileDb)
 
