@@ -26,10 +26,8 @@ Module basFileCheckDB
         '------------------------------------------------------------
         Dim strPath As String           'ファイルパス
         Dim strMsg As String            'メッセージ
-        Dim bolReturn As Boolean
         Dim strConection As String
         Dim strDBFileName_IN_APP As String  'Appフォルダのデータベースファイル名
-        Dim strDBFileName_UserApp As String 'ユーザーアプリデータフォルダのデータベースファイル名
         Dim intGuideStep As Integer     '案内ステップ数
         Dim conChkADOX As ADOX.Catalog  'チェック用objADOX
         Dim conChkADO As ADODB.Connection 'チェック用objADO
@@ -144,13 +142,10 @@ Module basFileCheckDB
         Dim strMsg As String            'メッセージ
         Dim rsADODB As ADODB.Recordset  ' ADO オブジェクト変数
         Dim tblADOX As ADOX.Table
-        Dim colADOX As New ADOX.Column
-        Dim keyADOX As ADOX.Key               'Key
         Dim bolFindTable As Boolean     'テーブル名称
         Dim bolReturn As Boolean
         Dim strSQL As String                'SQL発行文字列
         Dim strErrMsg As String
-        Dim infTableColumns() As minfTableColumns
 
         AddTableToM_PASSWORD = eRetCode.failed         'とりあえず失敗で初期化
 

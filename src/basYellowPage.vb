@@ -34,18 +34,7 @@ Module basYellowPage
         Dim strVal As String = ""
         Dim strItem As String = ""
         Dim dblVal As Double = 0.0#
-        Dim strDb As String = ""
-        Dim strCaption As String = ""
-        Dim strValue As String = ""
         Dim bolOK As Boolean = False
-        Dim bolALL As Boolean = False
-        Dim intSetNo As Integer = -1
-        Dim iRow As Integer = 0
-        Dim iCol As Integer = 0
-        Dim infColor As Color = Nothing
-        Dim MITSUMORI_RECCount As Integer = 0
-        Dim X As Integer = 0
-        Dim strMsg As String = ""
 
         pGetSaveAddressBookSetting = eRetCode.failed
 
@@ -316,7 +305,7 @@ Module basYellowPage
                     If pIn2String(objRecordSet.Item("グループ名").ToString, False, "", False).Length = 0 Then Continue Do
                     pintinfGroupListCount += 1
                     strNameBuf = pIn2String(objRecordSet.Item("グループ名").ToString, False, "", False)
-                    objCmb.Items.Add(pIn2String(strNameBuf, False, "", False))
+                    objCmb.Items.Add(strNameBuf)
                     ReDim Preserve pinfGroupList(pintinfGroupListCount)
 
                     pinfGroupList(pintinfGroupListCount).strName = strNameBuf
@@ -365,7 +354,6 @@ Module basYellowPage
         Dim j As Integer = 0
         Dim bolFind As Boolean = False
         Dim intUseCount As Integer = -1
-        Dim lngUpdateNo As Long = 0
 
         pOLEDBInSertGroupList = eRetCode.failed
 
@@ -864,7 +852,6 @@ Module basYellowPage
         Dim strSQL As String = ""
         Dim objCom As New OleDb.OleDbCommand
         Dim objRecordSet As OleDb.OleDbDataReader = Nothing
-        Dim intCnt As Integer = 0
         Dim strMsg As String = ""
         Dim strCopyBuf As String = ""
         Dim strSpaceKaigyou As String = ""
@@ -1105,7 +1092,6 @@ Module basYellowPage
         Dim strSQL As String = ""
         Dim objCom As New OleDb.OleDbCommand
         Dim objRecordSet As OleDb.OleDbDataReader = Nothing
-        Dim intCnt As Integer = 0
         Dim strMsg As String = ""
         Dim strCopyBuf As String = ""
         Dim strSpaceKaigyou As String = ""
@@ -1234,13 +1220,10 @@ Module basYellowPage
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function pOLEDBPutExcel2MemberList(ByVal lngNo() As Long, ByRef strSortKey As String) As eRetCode
-        Dim strDbPath As String = pinfYp.strFileDbFull
-        Dim strDB As String = ""
         Dim strSQL As String = ""
         Dim objCom As New OleDb.OleDbCommand
         Dim objRecordSet As OleDb.OleDbDataReader = Nothing
         Dim frmProBar As frm_ProgressBar = Nothing
-        Dim bolCompFind As Boolean = False
         Dim i As Integer = 0
         Dim strOrder As String = ""
         Dim strFileName As String = "Memberlist.xls"
@@ -1249,7 +1232,6 @@ Module basYellowPage
         Dim objWork As Microsoft.Office.Interop.Excel.Workbook = Nothing    'ワークブック
         Dim objSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing  'ワークシート
         Dim objRange As Microsoft.Office.Interop.Excel.Range = Nothing
-        Dim strMsg As String = ""
         Dim rowNo As Integer = 0
         Dim bolObjExcel As Boolean = False
         Dim bolSuccess As Boolean = False
@@ -1258,7 +1240,6 @@ Module basYellowPage
         ' lngNo holds the AUTO_NO values to export. Every M_USER row is read and kept only if its
         ' number appears in this array, so the work grows with rows times selected numbers.
         Dim lngMaxRow As Long = UBound(lngNo)
-        Dim strRangeMax As String = ""
         Dim strColName As String = "A"
         Dim strErr As String = ""
 
@@ -1338,7 +1319,7 @@ Module basYellowPage
                         rowNo += 1
                         For i = 0 To objRecordSet.FieldCount - 1
                             objRange = objSheet.Cells(rowNo, i + 1)
-                            objRange.Value = objRecordSet.GetName(i).ToString
+                            objRange.Value = objRecordSet.GetName(i)
                         Next
                     End If
                     lngUserNoHenkan = pIn2Number(objRecordSet(0).ToString)
@@ -1425,7 +1406,7 @@ Module basYellowPage
 
         Catch ex As Exception
             strErr = "pOLEDBPutExcel2MemberList.で処理エラーがありました"
-            strErr = strErr & vbCrLf & " " & ex.Message.ToString
+            strErr = strErr & vbCrLf & " " & ex.Message
             strErr = strErr & vbCrLf & "のエラーがありました."
             MessageBox.Show(strErr, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally

@@ -58,7 +58,7 @@ Public Class frmMain
             Me.Top = mHEIGHT_MIN
             ' With no saved position, the form is centred across the working area. For example, a
             ' width of 1920 and a form width of 382 give Left 769.
-            Me.Left = CDbl(FormSize.Width - Me.Width) / 2
+            Me.Left = (FormSize.Width - Me.Width) / 2
         Else
             ' A window saved past the right edge is pulled back so it is fully visible.
             If Me.Left > pGetScreenWidth() - Me.Width Then
@@ -89,7 +89,6 @@ Public Class frmMain
 
     Private Sub aldafenYellowPage_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Dim bolNG = pNGDomainTOA(False)
-        Dim strMsg = ""
 
         If bolNG Then
             Application.Exit()
@@ -246,8 +245,7 @@ Public Class frmMain
 
             pRetVal = pOLEDBConnectDB(pinfYp.strFileDbFull, pMDBConn, "", "", True, "")
             If pRetVal = eRetCode.failed Then
-                Dim objYesNo As Object = "データベースに接続できませんでした."
-                MessageBox.Show(Me, objYesNo, "確認",
+                MessageBox.Show(Me, "データベースに接続できませんでした.", "確認",
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
             txtTelNo.Text = strTel
@@ -340,9 +338,8 @@ Public Class frmMain
 
 
     Private Sub CmdHelp_Click(sender As Object, e As EventArgs) Handles CmdHelp.Click
-        Dim objHelp As System.Diagnostics.Process = Nothing
         Try
-            objHelp = System.Diagnostics.Process.Start("http://help.example/files/ADDRESSBOOK.pdf")
+            System.Diagnostics.Process.Start("http://help.example/files/ADDRESSBOOK.pdf")
         Catch ex As Exception
             Dim strMsg As String = ""
             strMsg = "CmdHelp_Click.で処理エラーがありました."
@@ -375,7 +372,6 @@ Public Class frmMain
             Dim vInfo As String()
             Dim i As Integer = 0
             Dim bolClear As Boolean = False
-            Dim msg As String = ""
 
             ' With several rows selected, the clipboard is cleared once here and False is passed
             ' for every row. With one row, True is passed instead.
@@ -432,7 +428,6 @@ Public Class frmMain
             Dim vInfo As String()
             Dim i As Integer = 0
             Dim bolClear As Boolean = False
-            Dim msg As String = ""
 
             If lstName.SelectedIndices.Count > 1 Then
                 bolClear = False
@@ -485,7 +480,6 @@ Public Class frmMain
             Dim vInfo As String()
             Dim i As Integer = 0
             Dim bolClear As Boolean = False
-            Dim msg As String = ""
 
             If lstName.SelectedIndices.Count > 1 Then
                 bolClear = False
@@ -685,7 +679,6 @@ Public Class frmMain
             Dim vInfo As String()
             Dim i As Integer = 0
             Dim bolClear As Boolean = False
-            Dim msg As String = ""
 
             If lstName.SelectedIndices.Count > 1 Then
                 bolClear = False
@@ -844,7 +837,6 @@ Public Class frmMain
         Dim strBaseFolder As String = pGetAppPath()
         Dim strFromFileFull = pAdd_PathFileNet(strBaseFolder, pFILE_MDB)
         Dim strTo As String = pGetPathSettingApp()
-        Dim bolChk As Boolean = False
         Dim strMsg As String = ""
 
         Dim strTo_FileFull = pAdd_PathFileNet(strTo, pFILE_MDB)

@@ -73,9 +73,7 @@ Public Class frmPasswod
 #Region "キーイベント/クリックイベント"
     Private Sub frmPasswod_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
-            Dim bolDummy As Boolean
-            bolDummy = (e.Modifiers <> Keys.Shift)
-            Me.SelectNextControl(Me.ActiveControl, bolDummy, True, True, True)
+            Me.SelectNextControl(Me.ActiveControl, e.Modifiers <> Keys.Shift, True, True, True)
             e.Handled = True
         End If
     End Sub
@@ -398,18 +396,14 @@ Public Class frmPasswod
     Private Sub GetSaveFromControlSetting(ByVal bolGet As eGetSave)
 
         Dim strPathApp As String = pGetPathSettingApp()
-        Dim intFile As Integer
         Dim strFileName As String
         Dim strData As String
         'file項目
         Dim lngIdx As Integer = 0
-        Dim dblNow As Double = 0
         Dim strItem As String
         Dim strVal As String = ""
         Dim dblVal As Double = 0
         Dim bolVal As Boolean = False
-
-        intFile = FreeFile()
 
         strFileName = pAdd_PathFile(strPathApp, pGetApp2RouteExecuteName() & "_" & "SQLServer.ini")
         If bolGet = eGetSave.eGet Then
@@ -532,7 +526,7 @@ Public Class frmPasswod
                     'MONTH_ADD_FLG
                     strData = strData & ControlChars.Tab & pIn2Number(rs("MONTH_ADD_FLG")).ToString
                     '備考
-                    strData = strData & ControlChars.Tab & pIn2String(rs("REMARKS"), False, "", False).ToString
+                    strData = strData & ControlChars.Tab & pIn2String(rs("REMARKS"), False, "", False)
                     'キー№(使用時)
                     strData = strData & ControlChars.Tab & pIn2Number(rs("KEYNO")).ToString("0000")
 
@@ -567,10 +561,8 @@ Public Class frmPasswod
         Dim strErrMsg As String = ""
         Dim strSQL As String = ""
         Dim exe As New OleDb.OleDbCommand
-        Dim rs As OleDb.OleDbDataReader = Nothing
         Dim lngCnt As Integer = 0
-        Dim strData As String = ""
-        Dim lngKeyNo As Long = CLng(pIn2Number(txtKeyNo.Text.Trim))
+        Dim lngKeyNo As Long = pIn2Number(txtKeyNo.Text.Trim)
         Dim strKeyName As String = txtKeyName.Text.Trim
         Dim strURL As String = txtURL.Text.Trim
         Dim strUserName As String = txtUserName.Text.Trim

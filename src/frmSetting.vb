@@ -147,7 +147,6 @@ Public Class frmSetting
         Handles CmdOpenMDB.Click
         Dim strFileDb As String
         Dim strS As String
-        Dim pProcess As System.Diagnostics.Process
 
         strFileDb = pFILE_MDB
         strS = pIn2String(Me.TxtPath.Text, False, "", False)
@@ -158,7 +157,7 @@ Public Class frmSetting
         ' The database is opened through its shell association only when the file exists;
         ' otherwise nothing happens.
         If pRetVal = eRetCode.OK Then
-            pProcess = System.Diagnostics.Process.Start(strFileDb)
+            System.Diagnostics.Process.Start(strFileDb)
         End If
 
     End Sub

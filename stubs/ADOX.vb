@@ -142,8 +142,4 @@ Namespace ADOX
         End Sub
     End Class
 
-    ' Only declared by the app; never used.
-    Public Class Key
-    End Class
-
 End Namespace
