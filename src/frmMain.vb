@@ -921,7 +921,7 @@ Public Class frmMain
 
         Dim strSQL As String = ""
         Dim intCnt As Integer = 0
-        Dim strGroup As String = ""
+        Dim strKana As String = ""
         Dim objCmd As New OleDbCommand
         Dim objDr As OleDbDataReader = Nothing
         Dim strNameFind As String = "m.かな検索キー"
@@ -930,16 +930,16 @@ Public Class frmMain
         Dim iMax As Integer = 0
         Dim strParam As String = ""
         Dim strInfoName As String = ""
-        Dim strInfoSpace As String = ""
+        Dim strAutoNo As String = ""
         Dim strCompName As String = ""
         Dim strName As String = ""
-        Dim bolSameCompName As Boolean = False
-        Dim strSameCompName As String = Space(100)
+        Dim bolPersonFirst As Boolean = False
+        Dim strPadding As String = Space(100)
         Dim strBlank As String = ""
         Dim intNameLen As Integer = 0
         Dim strTelNo As String = ""
         Dim strTelNoMobile As String = ""
-        Dim strName2024 As String = ""
+        Dim strKanaSei As String = ""
         Dim strPostName As String = ""
         Dim strSecName As String = ""
         Dim strGroupNameSelect As String = ""
@@ -948,7 +948,7 @@ Public Class frmMain
         Dim strDispNo As String = "9"
         Dim bolDispALL As Boolean = False
         Dim bolDispHide As Boolean = False
-        Dim strTopDispMark As String = ""
+        Dim strInHouseMark As String = ""
 
 
         pControlRedrawOff(lstName)
@@ -974,7 +974,7 @@ Public Class frmMain
         If pIn2String(CmbGroup.Text, False, "", False) = pMOJI_個人 Then
             strNameFind = "m.かな検索キー"
             strOrder = "m.かな検索キー,m.かな検索氏,m.かな検索会社キー,m.かな検索会社名"
-            bolSameCompName = True
+            bolPersonFirst = True
         ElseIf pIn2String(CmbGroup.Text, False, "", False) = pMOJI_全て Then
             strNameFind = "m.かな検索会社キー"
             strOrder = "m.かな検索会社キー,m.かな検索会社名,m.かな検索キー,m.かな検索氏"
@@ -1017,8 +1017,8 @@ Public Class frmMain
                 bolWhere = True
                 iMax = LstKana.Items.Count - 1
                 For i = 0 To iMax
-                    strGroup = LstKana.Items(i).ToString
-                    If strGroup = mMOJI_その他 Then
+                    strKana = LstKana.Items(i).ToString
+                    If strKana = mMOJI_その他 Then
                         Continue For
                     End If
                     intCnt = intCnt + 1
@@ -1030,7 +1030,7 @@ Public Class frmMain
                     ' OLE DB binds "?" markers by position, not by name. The kana parameters must
                     ' be added in the same order as their markers and before the group parameters
                     ' below.
-                    objCmd.Parameters.AddWithValue("@Kana" & i, strGroup)
+                    objCmd.Parameters.AddWithValue("@Kana" & i, strKana)
                 Next
             Else
                 bolWhere = True
@@ -1070,10 +1070,10 @@ Public Class frmMain
             If objDr.HasRows Then
                 Do While objDr.Read
                     strCompName = pIn2String(objDr.Item("会社名略名").ToString, False, "", False)
-                    strInfoSpace = pIn2String(objDr.Item("AUTO_NO").ToString, False, "", False)
+                    strAutoNo = pIn2String(objDr.Item("AUTO_NO").ToString, False, "", False)
                     strTelNo = pIn2String(objDr.Item("電話番号").ToString, False, "", False)
                     strTelNoMobile = pIn2String(objDr.Item("携帯電話番号").ToString, False, "", False)
-                    strName2024 = " (" & pIn2String(objDr.Item("かな検索氏").ToString, False, "", False) & ")"
+                    strKanaSei = " (" & pIn2String(objDr.Item("かな検索氏").ToString, False, "", False) & ")"
                     strPostName = pIn2String(objDr.Item("役職名").ToString, False, "", False)
                     strSecName = pIn2String(objDr.Item("部署名1").ToString, False, "", False)
                     ' This joins 部署名1 and 部署名2 into one bracketed section. For example, "営業" and
@@ -1093,7 +1093,7 @@ Public Class frmMain
                     Else
                         strPostName = strSecName
                     End If
-                    If bolSameCompName = True Then
+                    If bolPersonFirst = True Then
                         strName = pIn2String(objDr.Item("氏").ToString, False, "", False) & " " & pIn2String(objDr.Item("名").ToString, False, "", False)
                         If strCompName <> "" Then
                             strInfoName = strCompName
@@ -1122,9 +1122,9 @@ Public Class frmMain
                     ' A non-zero COMP_FLG puts the in-house marker into field 4. lstName_DrawItem
                     ' looks for it to colour the row.
                     If pIn2Number(objDr.Item("COMP_FLG")) = 0 Then
-                        strTopDispMark = ""
+                        strInHouseMark = ""
                     Else
-                        strTopDispMark = mMSG_社内キー
+                        strInHouseMark = mMSG_社内キー
                     End If
 
                     ' Each row is one string: the name padded to 20, the info name, the kana
@@ -1132,7 +1132,7 @@ Public Class frmMain
                     ' mobile, post/section, the in-house marker and AUTO_NO. Split by vbTab, field
                     ' 0 is the display part and UBound is 5, which is what every handler checks
                     ' through mListRowTabCount.
-                    strName = strName & strBlank & strInfoName & strName2024 & strSameCompName & vbTab & strTelNo & vbTab & strTelNoMobile & vbTab & strPostName & vbTab & strTopDispMark & vbTab & strInfoSpace
+                    strName = strName & strBlank & strInfoName & strKanaSei & strPadding & vbTab & strTelNo & vbTab & strTelNoMobile & vbTab & strPostName & vbTab & strInHouseMark & vbTab & strAutoNo
                     If bolDispALL Then
                         If pIn2Number(objDr.Item("表示フラグ").ToString) = 9 Then
                             ' This marks hidden rows in the all and hidden views. The mark is put

@@ -282,9 +282,9 @@ Public Class frmPasswod
     txtKeyName.KeyPress, txtURL.KeyPress,
     txtUserName.KeyPress, txtPassword.KeyPress, txtRemarks.KeyPress
         If e.KeyChar = ChrW(Keys.Return) OrElse e.KeyChar = ChrW(Keys.Escape) Then
-            Dim strDummy As String = ActiveControl.Name.ToLower
+            Dim strControlName As String = ActiveControl.Name.ToLower
 
-            Select Case strDummy
+            Select Case strControlName
                 Case "txtkeyname"
                 Case "txturl"
                 Case "txtusername"
@@ -297,7 +297,7 @@ Public Class frmPasswod
 
         End If
     End Sub
-    Private Sub txtURL_GotFocus(sender As Object, e As EventArgs) Handles _
+    Private Sub TextBox_GotFocus(sender As Object, e As EventArgs) Handles _
     txtKeyName.GotFocus, txtURL.GotFocus, txtUserName.GotFocus, txtPassword.GotFocus, txtRemarks.GotFocus
         Try
             Dim wkTextBox As System.Windows.Forms.TextBox
@@ -393,7 +393,7 @@ Public Class frmPasswod
     End Sub
     'コントロールの設定をファイルへ保存
     'ファイルから設定読込
-    Private Sub GetSaveFromControlSetting(ByVal bolGet As eGetSave)
+    Private Sub GetSaveFromControlSetting(ByVal eGetOrSave As eGetSave)
 
         Dim strPathApp As String = pGetPathSettingApp()
         Dim strFileName As String
@@ -406,7 +406,7 @@ Public Class frmPasswod
         Dim bolVal As Boolean = False
 
         strFileName = pAdd_PathFile(strPathApp, pGetApp2RouteExecuteName() & "_" & "SQLServer.ini")
-        If bolGet = eGetSave.eGet Then
+        If eGetOrSave = eGetSave.eGet Then
             'データ取得
             chkTopMost.Checked = True
             'ファイルがある時

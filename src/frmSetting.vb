@@ -34,14 +34,14 @@ Public Class frmSetting
     Private Sub CmdRef_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                         Handles CmdRef.Click
         Dim strFolder As String = ""
-        Dim strS As String = ""
+        Dim strPath As String = ""
         Dim strFile As String = ""
         Dim strMsg As String = ""
 
-        strS = pIn2String(Me.TxtPath.Text, False, "", False)
+        strPath = pIn2String(Me.TxtPath.Text, False, "", False)
 
         '保存先を取得する.
-        strFolder = pOpenFolderDialog("フォルダを選択して下さい.", strS, False)
+        strFolder = pOpenFolderDialog("フォルダを選択して下さい.", strPath, False)
 
 
         'フォルダ選択のキャンセルチェック
@@ -146,11 +146,11 @@ Public Class frmSetting
     Private Sub CmdOpenMDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles CmdOpenMDB.Click
         Dim strFileDb As String
-        Dim strS As String
+        Dim strPath As String
 
         strFileDb = pFILE_MDB
-        strS = pIn2String(Me.TxtPath.Text, False, "", False)
-        strFileDb = pAdd_PathFile(strS, strFileDb)
+        strPath = pIn2String(Me.TxtPath.Text, False, "", False)
+        strFileDb = pAdd_PathFile(strPath, strFileDb)
 
         '存在チェック
         pRetVal = pChk_File(strFileDb)
@@ -165,38 +165,38 @@ Public Class frmSetting
     Private Sub CmdOpenExplorer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles CmdOpenExplorer.Click
 
-        Dim strS As String
+        Dim strPath As String
 
-        strS = Me.TxtPath.Text.Trim
+        strPath = Me.TxtPath.Text.Trim
 
-        Call pOpenExplorer(strS)
+        Call pOpenExplorer(strPath)
 
     End Sub
 
     Private Sub TxtPath_DragDrop(sender As Object, e As DragEventArgs) _
         Handles TxtPath.DragDrop
-        Dim pAryStr As String()
+        Dim strAry As String()
         Dim objFileAttr As System.IO.FileAttributes
         Dim strMsg = "ファイルは追加できません."
         Dim intMatch As Integer = 0
 
-        pAryStr = e.Data.GetData(DataFormats.FileDrop)
+        strAry = e.Data.GetData(DataFormats.FileDrop)
 
         System.Windows.Forms.Application.DoEvents()
 
 
         ' Only a single dropped item is accepted; several items are rejected as a whole.
-        If pAryStr.Length > 1 Then
+        If strAry.Length > 1 Then
             strMsg = "複数のフォルダは追加できません."
             Call MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
-            objFileAttr = System.IO.File.GetAttributes(pAryStr(0))
+            objFileAttr = System.IO.File.GetAttributes(strAry(0))
             ' A single file, as opposed to a folder, falls through with intMatch still 0 and is
             ' rejected.
             If (objFileAttr And System.IO.FileAttributes.Directory) = _
                 System.IO.FileAttributes.Directory Then
                 '単一のフォルダ
-                TxtPath.Text = pAryStr(0)
+                TxtPath.Text = strAry(0)
                 intMatch = 1
             End If
             If intMatch = 0 Then
