@@ -764,10 +764,10 @@ Module basYellowPage
     ''' <summary>
     ''' コンセント会社一覧を設定
     ''' </summary>
-    ''' <param name="objCmb"></param>
+    ''' <param name="objList"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function pOLEDBGetMCompany2ListBox(ByVal objCmb As ListBox) As eRetCode
+    Public Function pOLEDBGetMCompany2ListBox(ByVal objList As ListBox) As eRetCode
         Dim strSQL As String = ""
         Dim objCom As New OleDb.OleDbCommand
         Dim objRecordSet As OleDb.OleDbDataReader = Nothing
@@ -787,7 +787,7 @@ Module basYellowPage
             If pRetVal = eRetCode.failed Then Return eRetCode.failed
         End If
 
-        objCmb.Items.Clear()
+        objList.Items.Clear()
 
         Try
             objCom.Connection = pMDBConn
@@ -816,7 +816,7 @@ Module basYellowPage
                         strSpaceBuf = Space(20 - lngSizeBuf)
                     End If
                     str値 = strKJCompName & strSpaceBuf & vbTab & pIn2String(objRecordSet.Item("会社名").ToString, False, "", False)
-                    objCmb.Items.Add(str値)
+                    objList.Items.Add(str値)
 
                     intCnt += 1
                 Loop
@@ -854,12 +854,12 @@ Module basYellowPage
         Dim objRecordSet As OleDb.OleDbDataReader = Nothing
         Dim strMsg As String = ""
         Dim strCopyBuf As String = ""
-        Dim strSpaceKaigyou As String = ""
-        Dim strSpaceSix As String = ""
-        Dim strSpaceSsn As String = ""
+        Dim strSepSection2 As String = ""
+        Dim strSepSection1 As String = ""
+        Dim strSepPost As String = ""
         Dim strClipBd As String = ""
-        Dim bolSei As Boolean = False
-        Dim bolCompInfo As Boolean = False
+        Dim bolMailOnly As Boolean = False
+        Dim bolPersonName As Boolean = False
         Dim bolMail As Boolean = False
         Dim strMarkBuf As String = ""
         Dim bol社内 As Boolean = False
@@ -876,17 +876,17 @@ Module basYellowPage
         ' any other value (1 is the default) uses a space after 部署名1 and 役職名 and a line break
         ' after 部署名2.
         If infS.intPattern = 0 Then
-            strSpaceSix = vbCrLf
-            strSpaceKaigyou = vbCrLf
-            strSpaceSsn = vbCrLf
+            strSepSection1 = vbCrLf
+            strSepSection2 = vbCrLf
+            strSepPost = vbCrLf
         ElseIf infS.intPattern = 2 Then
-            strSpaceSix = " "
-            strSpaceKaigyou = " "
-            strSpaceSsn = " "
+            strSepSection1 = " "
+            strSepSection2 = " "
+            strSepPost = " "
         Else
-            strSpaceSix = " "
-            strSpaceKaigyou = vbCrLf
-            strSpaceSsn = " "
+            strSepSection1 = " "
+            strSepSection2 = vbCrLf
+            strSepPost = " "
         End If
 
         ' E-mail only, without company name or telephone: only the addresses are copied, each
@@ -895,7 +895,7 @@ Module basYellowPage
         If infPara.bolEmail And infPara.bolCompName = False _
         And infPara.bolCompTel = False Then
             '宛名だけ
-            bolSei = True
+            bolMailOnly = True
         ElseIf infPara.bolEmail And infPara.bolCompName Then
             If infS.bolPutMark = True Then strMarkBuf = pMSG_MARK
         End If
@@ -939,7 +939,7 @@ Module basYellowPage
                     bol社内 = False
                 End If
 
-                If bolSei = True Then
+                If bolMailOnly = True Then
                     strCopyBuf = pinfYp.strSeparator & pIn2String(objRecordSet.Item("メールアドレスPC").ToString, False, "", False)
 
                     If infS.bolChkMailMobile = True Then
@@ -980,13 +980,13 @@ Module basYellowPage
                         End If
                         '部署名1
                         If infS.bolChkSelctionName1 = True Then
-                            strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("部署名1").ToString, False, "", False) & strSpaceSix
+                            strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("部署名1").ToString, False, "", False) & strSepSection1
                         End If
                         '部署名2 
                         If infS.bolChkSelctionName2 = True Then
                             If pIn2String(objRecordSet.Item("部署名2").ToString, False, "", False) = "" Then
                             Else
-                                strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("部署名2").ToString, False, "", False) & strSpaceKaigyou
+                                strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("部署名2").ToString, False, "", False) & strSepSection2
                             End If
                         End If
 
@@ -994,23 +994,23 @@ Module basYellowPage
                         If infS.bolChkPostName = True Then
                             If pIn2String(objRecordSet.Item("役職名").ToString, False, "", False) = "" Then
                             Else
-                                strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("役職名").ToString, False, "", False) & strSpaceSsn
+                                strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("役職名").ToString, False, "", False) & strSepPost
                             End If
                         End If
 
 
                         '氏
                         If infS.bolChkFamilyName = True Then
-                            bolCompInfo = True
+                            bolPersonName = True
                             strCopyBuf = strCopyBuf & pIn2String(objRecordSet.Item("氏").ToString, True, "", False)
                         End If
                         '名
                         If infS.bolChkName = True Then
-                            bolCompInfo = True
+                            bolPersonName = True
                             strCopyBuf = strCopyBuf & " " & pIn2String(objRecordSet.Item("名").ToString, True, "", False)
                         End If
                         ' " 様" is only added when the family name or the given name was included.
-                        If bolCompInfo = True Then
+                        If bolPersonName = True Then
                             strCopyBuf = strCopyBuf & " 様" & vbCrLf
                         End If
 
@@ -1048,7 +1048,7 @@ Module basYellowPage
                     strClipBd = Clipboard.GetText
                     If pIn2String(strClipBd, False, "", False) = "" Then
                     Else
-                        If bolSei = True Then
+                        If bolMailOnly = True Then
                             strCopyBuf = strClipBd & strCopyBuf
                         Else
                             strCopyBuf = strClipBd & vbCrLf & strCopyBuf
@@ -1094,9 +1094,9 @@ Module basYellowPage
         Dim objRecordSet As OleDb.OleDbDataReader = Nothing
         Dim strMsg As String = ""
         Dim strCopyBuf As String = ""
-        Dim strSpaceKaigyou As String = ""
-        Dim strSpaceSix As String = ""
-        Dim strSpaceSsn As String = ""
+        Dim strSepSection2 As String = ""
+        Dim strSepSection1 As String = ""
+        Dim strSepPost As String = ""
         Dim strClipBd As String = ""
 
         pOLEDBCopyAddressInfo2ClipBoard = eRetCode.failed
@@ -1111,17 +1111,17 @@ Module basYellowPage
         ' Same pattern values as the e-mail copy, but for any value other than 0 and 2, 部署名1 and
         ' 部署名2 end with a line break and 役職名 ends with a space.
         If infS.intPattern = 0 Then
-            strSpaceSix = vbCrLf
-            strSpaceKaigyou = vbCrLf
-            strSpaceSsn = vbCrLf
+            strSepSection1 = vbCrLf
+            strSepSection2 = vbCrLf
+            strSepPost = vbCrLf
         ElseIf infS.intPattern = 2 Then
-            strSpaceSix = " "
-            strSpaceKaigyou = " "
-            strSpaceSsn = " "
+            strSepSection1 = " "
+            strSepSection2 = " "
+            strSepPost = " "
         Else
-            strSpaceSix = vbCrLf
-            strSpaceKaigyou = vbCrLf
-            strSpaceSsn = " "
+            strSepSection1 = vbCrLf
+            strSepSection2 = vbCrLf
+            strSepPost = " "
         End If
 
         Try
