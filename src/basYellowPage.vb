@@ -1460,7 +1460,7 @@ Module basYellowPage
         Public bolChkCompanyName As Boolean
         Public bolChkSelctionName1 As Boolean
         Public bolChkSelctionName2 As Boolean
-        Public bolChkPostName As String
+        Public bolChkPostName As Boolean
         Public bolChkFamilyName As Boolean
         Public bolChkName As Boolean
         Public bolAlwaysConnect As Boolean
