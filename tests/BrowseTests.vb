@@ -1,4 +1,4 @@
-''' <summary>J2 browse, J3 show one, J8 select all / none.</summary>
+''' <summary>Browse, show one, select all / none.</summary>
 Public Class BrowseTests
     Inherits AppTest
 
@@ -13,7 +13,7 @@ Public Class BrowseTests
         Return StartMain()
     End Function
 
-    <Test> Public Sub J2_ListsContactsOfKanaRowAndGroupInOrder()
+    <Test> Public Sub ListsContactsOfKanaRowAndGroupInOrder()
         Dim f = StartWithContacts()
         Assert.That(f.CmbGroup.Text, [Is].EqualTo("会社順"))
         Assert.That(Surnames(f), [Is].EqualTo({"Smith", "佐藤", "田中", "山田"}))
@@ -38,7 +38,7 @@ Public Class BrowseTests
         Assert.That(Surnames(f), [Is].EqualTo({"*鈴木"}))
     End Sub
 
-    <Test> Public Sub J2_PersonalRowWithoutCompanyShowsNoCompanyOfTheRowBefore()
+    <Test> Public Sub PersonalRowWithoutCompanyShowsNoCompanyOfTheRowBefore()
         UseDatabase()
         AddUser("佐藤", "さとう", "アルファ商事", "あるふぁ")
         AddUser("清水", "しみず", "", "")
@@ -48,7 +48,7 @@ Public Class BrowseTests
         Assert.That(f.lstName.Items(1).ToString, Does.Not.Contain("アルファ商事"))
     End Sub
 
-    <Test> Public Sub J2_InHouseRowIsDrawnBlueOnLightBlue()
+    <Test> Public Sub InHouseRowIsDrawnBlueOnLightBlue()
         Dim f = StartWithContacts()
         Dim row = Array.IndexOf(Surnames(f), "田中")
         Using bmp As New Bitmap(f.lstName.Width, f.lstName.Height)
@@ -60,7 +60,7 @@ Public Class BrowseTests
         End Using
     End Sub
 
-    <Test> Public Sub J3_ClickOnRowShowsPhonesPostAndTooltip()
+    <Test> Public Sub ClickOnRowShowsPhonesPostAndTooltip()
         Dim f = StartWithContacts()
         f.lstName.SelectedIndex = 1
         Assert.That(f.txtTelNo.Text, [Is].EqualTo("03-1111-2222"))
@@ -69,7 +69,7 @@ Public Class BrowseTests
         Assert.That(f.objToolTip.GetToolTip(f.lstName), Does.StartWith("アルファ商事").And.Contain("佐藤 太郎 (さとう)"))
     End Sub
 
-    <Test> Public Sub J8_SelectAllAndNone()
+    <Test> Public Sub SelectAllAndNone()
         Dim f = StartWithContacts()
         f.objMenuCheckAll.PerformClick()
         Assert.That(f.lstName.SelectedIndices.Count, [Is].EqualTo(4))

@@ -1,4 +1,4 @@
-''' <summary>J4 to J7: the four copies to the clipboard, each with two selected rows.</summary>
+''' <summary>The four copies to the clipboard, each with two selected rows.</summary>
 Public Class CopyTests
     Inherits AppTest
 
@@ -13,7 +13,7 @@ Public Class CopyTests
         Return StartMain()
     End Function
 
-    <Test> Public Sub J4_CompanyNameAndMailWithMarkLineAndInHouseGreeting()
+    <Test> Public Sub CompanyNameAndMailWithMarkLineAndInHouseGreeting()
         Dim f = StartWithContacts("bolMark:True", "LayOutPattern:0")
         Dim sato = MARK & vbCrLf & "宛先(会社):" & vbCrLf & "さとう@pc.example" & vbCrLf & "宛先(携帯):" & vbCrLf & "さとう@mobile.example" & vbCrLf & vbCrLf &
                    "アルファ商事" & vbCrLf & "営業部" & vbCrLf & "一課" & vbCrLf & "課長" & vbCrLf & "佐藤 様" & vbCrLf & vbCrLf & "お世話になっています。" & vbCrLf
@@ -29,7 +29,7 @@ Public Class CopyTests
         Assert.That(Clipboard.GetText, [Is].EqualTo(sato & vbCrLf))
     End Sub
 
-    <Test> Public Sub J5_CompanyNameInPatternCWithGivenNameAndOwnGreeting()
+    <Test> Public Sub CompanyNameInPatternCWithGivenNameAndOwnGreeting()
         Dim f = StartWithContacts("bolChkName:True", "LayOutPattern:2", "GreetingComment:いつもありがとうございます。")
         SelectRows(f, 0, 2)
         f.objMenuCopyCompName.PerformClick()
@@ -38,14 +38,14 @@ Public Class CopyTests
             "ベータ" & vbCrLf & "営業部 一課 課長 山田 太郎 様" & vbCrLf & vbCrLf & "いつもありがとうございます。" & vbCrLf & vbCrLf))
     End Sub
 
-    <Test> Public Sub J6_MailAddressesEachAfterTheSeparator()
+    <Test> Public Sub MailAddressesEachAfterTheSeparator()
         Dim f = StartWithContacts("SEPARATOR:,", "bolChkMailMobile:False")
         SelectRows(f, 0, 2)
         f.objMenuCopyEmailAddr.PerformClick()
         Assert.That(Clipboard.GetText, [Is].EqualTo(",さとう@pc.example" & vbCrLf & ",やまだ@pc.example" & vbCrLf))
     End Sub
 
-    <Test> Public Sub J7_AddressBlock()
+    <Test> Public Sub AddressBlock()
         Dim f = StartWithContacts()
         SelectRows(f, 0, 2)
         f.objMenuCopyAddress.PerformClick()

@@ -1,8 +1,8 @@
-''' <summary>J9 add a contact, J10 edit a contact.</summary>
+''' <summary>Add a contact, edit a contact.</summary>
 Public Class EditTests
     Inherits AppTest
 
-    <Test> Public Sub J9_AddedContactIsListedUnderItsKanaRowWithCompanyAndGroup()
+    <Test> Public Sub AddedContactIsListedUnderItsKanaRowWithCompanyAndGroup()
         UseDatabase()
         AddUser("佐藤", "さとう", "アルファ商事", "あるふぁ", group:="取引先")
         Sql("Insert Into M_GROUP (グループ名) Values ('取引先')")
@@ -33,7 +33,7 @@ Public Class EditTests
         Assert.That(Surnames(f), [Is].EqualTo({"高橋"}))
     End Sub
 
-    <Test> Public Sub J9_SameNameAsksBeforeAddingAndEmptySurnameIsRefused()
+    <Test> Public Sub SameNameAsksBeforeAddingAndEmptySurnameIsRefused()
         UseDatabase()
         AddUser("佐藤", "さとう", "", "")
         Dim f = StartMain()
@@ -53,7 +53,7 @@ Public Class EditTests
         Assert.That(Column("Select count(*) From M_USER"), [Is].EqualTo({"1"}))
     End Sub
 
-    <Test> Public Sub J10_EditedContactIsSavedHiddenAndInHouse()
+    <Test> Public Sub EditedContactIsSavedHiddenAndInHouse()
         UseDatabase()
         AddUser("佐藤", "さとう", "アルファ商事", "あるふぁ", group:="取引先")
         AddUser("山田", "やまだ", "ベータ", "べーた", group:="協力会社")

@@ -1,10 +1,10 @@
 Imports System.IO
 
-''' <summary>J11 Excel export.</summary>
+''' <summary>Excel export.</summary>
 Public Class ExportTests
     Inherits AppTest
 
-    <Test> Public Sub J11_SelectedContactsGoToMemberlistOnTheDesktop()
+    <Test> Public Sub SelectedContactsGoToMemberlistOnTheDesktop()
         UseDatabase()
         AddUser("佐藤", "さとう", "アルファ商事", "あるふぁ", address2:="1-2-3")
         AddUser("鈴木", "すずき", "ガンマ", "がんま", hide:=9, address2:="4-5-6")

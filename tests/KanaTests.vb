@@ -1,4 +1,4 @@
-''' <summary>The head kana that LstKana filters on (pConvKana2Hiragana, used by J2 and J9).</summary>
+''' <summary>The head kana that LstKana filters on (pConvKana2Hiragana, used by browsing and adding a contact).</summary>
 Public Class KanaTests
     <Test> Public Sub HeadKanaOfHiraganaKatakanaHalfWidthVoicedAndOthers()
         Dim heads = {"あおい", "ぎん", "ガス", "ｶﾞｽ", "ぱん", "ボート", "ゆき", "ろば", "をとこ", "ン", "ABC", "漢字"}.Select(Function(s) pConvKana2Hiragana(s))

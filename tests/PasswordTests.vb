@@ -1,4 +1,4 @@
-''' <summary>J16 passwords.</summary>
+''' <summary>Passwords.</summary>
 Public Class PasswordTests
     Inherits AppTest
 
@@ -19,7 +19,7 @@ Public Class PasswordTests
         p.cmdUpdate.PerformClick()
     End Sub
 
-    <Test> Public Sub J16_NewEntryIsListedAndStoredAsBase64AndUpdatedInPlace()
+    <Test> Public Sub NewEntryIsListedAndStoredAsBase64AndUpdatedInPlace()
         Dim p = OpenPasswords()
         Fill(p, "銀行", "https://bank.example", "user1", "秘密pass")
         Assert.That(p.lstPass.Items.Count, [Is].EqualTo(1))
@@ -37,7 +37,7 @@ Public Class PasswordTests
         Assert.That(Messages, [Is].Empty)
     End Sub
 
-    <Test> Public Sub J16_EmptyFieldAndQuoteAreRefused()
+    <Test> Public Sub EmptyFieldAndQuoteAreRefused()
         Dim p = OpenPasswords()
         Fill(p, "銀行", "https://bank.example", "", "secret")
         Fill(p, "銀行", "https://bank.example", "user1", "it's")
@@ -45,7 +45,7 @@ Public Class PasswordTests
         Assert.That(Column("Select count(*) From M_PASSWORD"), [Is].EqualTo({"0"}))
     End Sub
 
-    <Test> Public Sub J16_LabelsCopyUserAndPasswordWithMonthAndTopMostIsKept()
+    <Test> Public Sub LabelsCopyUserAndPasswordWithMonthAndTopMostIsKept()
         Dim p = OpenPasswords()
         Fill(p, "銀行", "https://bank.example", "user1", "secret")
         p.lstPass.SelectedIndex = 0

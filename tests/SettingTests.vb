@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>J12 settings.</summary>
+''' <summary>Settings.</summary>
 Public Class SettingTests
     Inherits AppTest
 
@@ -15,7 +15,7 @@ Public Class SettingTests
         Return StartMain()
     End Function
 
-    <Test> Public Sub J12_UpdateSavesEveryOptionAndMainListReloadsFromTheNewFolder()
+    <Test> Public Sub UpdateSavesEveryOptionAndMainListReloadsFromTheNewFolder()
         Dim f = StartWithOtherFolder()
         Assert.That(Surnames(f), [Is].EqualTo({"佐藤", "山田"}))
         Dim markFirst As Boolean = True
@@ -53,7 +53,7 @@ Public Class SettingTests
         Assert.That(shown, [Is].EqualTo(OtherDir & " True True False"))
     End Sub
 
-    <Test> Public Sub J12_FolderWithoutDatabaseIsRefusedAndOnlyADroppedFolderFillsThePath()
+    <Test> Public Sub FolderWithoutDatabaseIsRefusedAndOnlyADroppedFolderFillsThePath()
         Dim f = StartWithOtherFolder()
         Dim saved = File.ReadAllText(IniFile)
         Dim empty = Directory.CreateDirectory(Path.Combine(SettingDir, "empty")).FullName

@@ -1,10 +1,10 @@
 Imports System.IO
 
-''' <summary>J1 start, J13 start with the OS, J14 window, J15 help.</summary>
+''' <summary>Start, start with the OS, window, help.</summary>
 Public Class StartTests
     Inherits AppTest
 
-    <Test> Public Sub J1_FirstStartMovesDatabaseIntoSettingsFolderAndOpensSettings()
+    <Test> Public Sub FirstStartMovesDatabaseIntoSettingsFolderAndOpensSettings()
         Dim proposed As String = Nothing
         OnDialog(Sub(d)
                      Dim s = DirectCast(d, frmSetting)
@@ -23,7 +23,7 @@ Public Class StartTests
         Assert.That(Messages, [Is].Empty)
     End Sub
 
-    <Test> Public Sub J1_StartOnSettingsLoadsGroupsAndListAndUpgradesSchemaOnce()
+    <Test> Public Sub StartOnSettingsLoadsGroupsAndListAndUpgradesSchemaOnce()
         Directory.CreateDirectory(SettingDir)
         File.Copy(ShippedDb, DbFile)
         File.WriteAllText(IniFile, "DataBasePath:" & SettingDir)
@@ -47,7 +47,7 @@ Public Class StartTests
         Assert.That(Messages, [Is].EqualTo({"アドレスブックを終了します."}))
     End Sub
 
-    <Test> Public Sub J1_SettingsNamingAFolderWithoutDatabaseShowNoDataRow()
+    <Test> Public Sub SettingsNamingAFolderWithoutDatabaseShowNoDataRow()
         File.WriteAllText(IniFile, "DataBasePath:" & Path.Combine(AppDir, "nowhere"))
         Dim f As New frmMain
         f.Show()
@@ -56,7 +56,7 @@ Public Class StartTests
         Assert.That(f.lstName.Items.Cast(Of String), [Is].EqualTo({"データファイルが存在しません."}))
     End Sub
 
-    <Test> Public Sub J13_StartWithTheOsSetsAndRemovesTheRunValue()
+    <Test> Public Sub StartWithTheOsSetsAndRemovesTheRunValue()
         UseDatabase()
         Dim f = StartMain()
         Assert.That(f.CmdStartUp.Text, [Is].EqualTo("SetStartUp"))
@@ -76,7 +76,7 @@ Public Class StartTests
         Assert.That(Messages, [Is].EqualTo({"自動起動を解除します." & vbCrLf & "よろしいですか?", "自動起動を解除します." & vbCrLf & "よろしいですか?"}))
     End Sub
 
-    <Test> Public Sub J14_CloseAfterConfirmationSavesPositionAndGroupForNextStart()
+    <Test> Public Sub CloseAfterConfirmationSavesPositionAndGroupForNextStart()
         UseDatabase()
         Sql("Insert Into M_GROUP (グループ名) Values ('取引先')")
         Dim f = StartMain()
@@ -98,13 +98,13 @@ Public Class StartTests
         Assert.That(f.CmbGroup.Text, [Is].EqualTo("取引先"))
     End Sub
 
-    <Test> Public Sub J14_FirstStartWithoutSavedPositionIsCentred()
+    <Test> Public Sub FirstStartWithoutSavedPositionIsCentred()
         UseDatabase()
         Dim f = StartMain()
         Assert.That(f.Left, [Is].EqualTo((Screen.PrimaryScreen.WorkingArea.Width - f.Width) \ 2).Within(1))
     End Sub
 
-    <Test> Public Sub J15_HelpThatCannotOpenShowsMessage()
+    <Test> Public Sub HelpThatCannotOpenShowsMessage()
         UseDatabase()
         Dim f = StartMain()
         f.CmdHelp.PerformClick()
